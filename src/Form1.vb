@@ -30,7 +30,6 @@ Public Class Form1
 
         IniControl.SetSections(New IniIOControl(IniControl.GetPath & "\Setting.ini"))
         PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
-        ComboBox1.MaxDropDownItems = IniControl.GetIniKey("URL", "rireki", "Setting.ini")
     End Sub
 
     Const GENERIC_ALL = &H10000000

@@ -174,7 +174,7 @@ Module IniControl
     ''' </summary>
     <System.Diagnostics.DebuggerStepThrough()> Public Function GetPath() As String
         Dim there As String = System.Reflection.Assembly.GetExecutingAssembly().Location
-        Dim dirwork() As String = there.Split("\")
+        Dim dirwork() As String = there.Replace("/", "\").Split("\")
         Dim dirpath As String
 
         Dim i As Integer

@@ -1,7 +1,7 @@
 Public Class SettingProfile
     'Sectionに使われる
     'プライベート変数
-    Private SectionName As String
+    Public SectionName As String
     Public found As Boolean
     ' プロパティ
     Public Property reload() As Integer
