@@ -36,29 +36,39 @@ Public Class navWebForDotNET
             ' cancelled.
             While True
                 req.Credentials = New Net.NetworkCredential(Username, Password)
+                ' A 401 comes as a WebException; its response is read like any other.
+                Dim res As Net.WebResponse
+                Try
+                    res = req.GetResponse()
+                Catch ex As Net.WebException When TypeOf ex.Response Is Net.HttpWebResponse AndAlso DirectCast(ex.Response, Net.HttpWebResponse).StatusCode = 401
+                    res = ex.Response
+                End Try
 
+                Try
                 ' The response is matched by its full type name. A file address gives a
                 ' FileWebResponse, which has no HTTP status, so it is accepted without any check.
-                If req.GetResponse().GetType().ToString = TYPE_FILE_WEB_RESPONSE Then
+                If res.GetType().ToString = TYPE_FILE_WEB_RESPONSE Then
                     ' Readfile checks the HTTP status only when this holds the HTTP type name.
                     ' Without a user name it stays Nothing, so that check is skipped.
                     Me.ReqsetType = TYPE_FILE_WEB_RESPONSE
                     Exit While
                 Else
                     Me.ReqsetType = TYPE_HTTP_WEB_RESPONSE
-                    If DirectCast(req.GetResponse, Net.HttpWebResponse).StatusCode = 401 Then
+                    If DirectCast(res, Net.HttpWebResponse).StatusCode = 401 Then
                         'Basic認証エラー…フォームの作成
                         Dim imput As ImputForm = New ImputForm(Username, Password)
                         ' Cancelling ends construction with a CredentialException that carries
                         ' "401".
-                        If imput.ShowDialog(Me) = DialogResult.Cancel Then            'Cancelボタンが押された場合には例外スロー
+                        If imput.ShowDialog() = DialogResult.Cancel Then            'Cancelボタンが押された場合には例外スロー
                             Throw New CredentialException(401)                      'キャンセルされた旨の例外を発生
                         End If
                         ' The values typed into the dialog are the ones sent on the next pass of
                         ' the loop.
                         Username = imput.User.Text                                  '入力された新しいユーザ名をセット
                         Password = imput.Pass.Text                                  '入力された新しいパスワードをセット
-                    ElseIf DirectCast(req.GetResponse, Net.HttpWebResponse).StatusCode = 200 Then
+                        ' A request is sent only once, so the next pass makes a new one.
+                        req = Net.WebRequest.Create(Url)
+                    ElseIf DirectCast(res, Net.HttpWebResponse).StatusCode = 200 Then
                         '確認完了
                         Me.Credential = New Net.NetworkCredential(Username, Password)   '認証情報を取得
                         ' Credential is set only here. After a file response or with no user name
@@ -66,6 +76,9 @@ Public Class navWebForDotNET
                         Exit While
                     End If
                 End If
+                Finally
+                    res.Close()
+                End Try
             End While
         End If
     End Sub
