@@ -54,12 +54,11 @@ Public Class Form4
             MsgBox("選択中のセクションが見つからなかったため、先頭のセクションに設定しました", MsgBoxStyle.Information)
         End If
 
-        ' The history length is read only when the list already has a selection.
-        If ListView1.SelectedIndicies.Count = 0 Then Exit Sub
-        ListView1.Items(0).Selected = True
         ' NumericUpDown2 accepts 0 to 10, so a stored value outside that range makes this
         ' assignment throw.
         NumericUpDown2.Value = CDec(IniControl.GetIniKey("URL", "rireki", "Setting.ini"))
+        If ListView1.SelectedIndicies.Count = 0 Then Exit Sub
+        ListView1.Items(0).Selected = True
     End Sub
 
     Private Sub Form4_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
