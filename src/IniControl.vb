@@ -42,7 +42,7 @@ Module IniControl
                 Return "falid"
             End If
             Dim value As String = CType(CType(ini.Sections(section), System.Collections.Hashtable)(key), String)
-            If value = Nothing Then
+            If value Is Nothing Then
                 value = "falid"
             End If
             Return value
