@@ -4,4 +4,11 @@
 ''' </summary>
 Public Class Form3
 
+    Public Sub New()
+        MyBase.New()
+
+        'この呼び出しは Windows フォーム デザイナで必要です。
+        InitializeComponent()
+    End Sub
+
 End Class

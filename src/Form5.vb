@@ -4,6 +4,13 @@
 ''' </summary>
 Public Class Form5
 
+    Public Sub New()
+        MyBase.New()
+
+        'この呼び出しは Windows フォーム デザイナで必要です。
+        InitializeComponent()
+    End Sub
+
     Private Sub Form5_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Num_Timeout.Value = GlobalSetting.Timeout
         Che_UseCheck.Checked = GlobalSetting.UseCheck
