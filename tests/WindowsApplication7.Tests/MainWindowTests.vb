@@ -1,0 +1,332 @@
+Imports WindowsApplication7
+
+''' <summary>The jobs of the main window (Form1), each run as Form1.Main runs the program.</summary>
+Public Class MainWindowTests
+    Implements IDisposable
+    Private f As Form1
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If f IsNot Nothing Then Finish(f)
+    End Sub
+
+    <Fact>
+    Public Sub Start_RestoresTheStoredWindowAndSection()
+        Fresh("Form.X=40", "Form.Y=50", "Form.Opacity=0.5", "Form.OpMouse=True", "Form.Topmost=True", "URL.0=http://127.0.0.1/a.png", "URL.1=http://127.0.0.1/b.png")
+        f = Start()
+        Assert.Equal("ShortCapture   Section:Default", f.Text)
+        Assert.Equal(New Point(40, 50), f.Location)
+        Assert.Equal(0.5, f.Opacity)
+        Assert.True(f.MenuItem8.Checked)
+        Assert.True(f.MenuItem27.Checked)
+        Assert.True(f.TopMost)
+        Assert.Equal({"http://127.0.0.1/a.png", "http://127.0.0.1/b.png"}, f.ComboBox1.Items.Cast(Of String)())
+    End Sub
+
+    <Fact>
+    Public Sub Start_UnknownCurrentSection_UsesTheFirstWithAMessage()
+        Fresh("CurrentSection.Current=Gone")
+        Using answers As New Answers()
+            f = Start()
+            Assert.Equal("iniファイルからカレントセクションが見つからなかったため、自動的に先頭のセクションが設定されました。", answers.Texts.Single())
+        End Using
+        Assert.Equal("ShortCapture   Section:Default", f.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Capture_DownloadsShowsAndCountsEachReload_UntilUnticked()
+        Using web As New WebServer(Png(Color.Red))
+            Fresh("Default.reload=1", "Default.Save=False")
+            f = Start()
+            f.ComboBox1.Text = web.Url & "cam.png"
+            f.CheckBox1.Checked = True
+            Assert.True(WaitFor(Function() f.StatusBarPanel2.Text = "2 / 2"), f.StatusBarPanel2.Text)
+            Assert.Equal(Png(Color.Red).Length, f.StatusBarPanel2.Value)
+            Assert.Equal(New Size(400, 240), f.PictureBox1.Image.Size)
+            Assert.Equal(Color.Red.ToArgb(), CType(f.PictureBox1.Image, Bitmap).GetPixel(5, 5).ToArgb())
+            Assert.False(f.ComboBox1.Enabled)
+
+            f.CheckBox1.Checked = False
+            AssertStatus(f, "に停止しました")
+            Dim requests As Integer = web.Requests
+            Pump(2500)
+            Assert.Equal(requests, web.Requests)
+            Assert.True(f.ComboBox1.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Capture_RefusesAnEmptyAddressAndOneWithoutAFileName()
+        Fresh()
+        f = Start()
+        f.CheckBox1.Checked = True
+        AssertStatus(f, "アドレスが入力されていません")
+        Assert.False(f.CheckBox1.Checked)
+
+        f.ComboBox1.Text = "http://127.0.0.1/images/"
+        f.CheckBox1.Checked = True
+        AssertStatus(f, "ファイルが見つかりません")
+        Assert.False(f.CheckBox1.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub Capture_ADownloadErrorIsShownAndCountedAsATry()
+        Fresh("Default.reload=1")
+        f = Start()
+        Dim missing As String = Path.Combine(Folder, "missing.png")
+        f.ComboBox1.Text = New Uri(missing).AbsoluteUri
+        f.CheckBox1.Checked = True
+        AssertStatus(f, "missing.png")
+        Assert.StartsWith("0 / ", f.StatusBarPanel2.Text)
+        Assert.NotEqual("0 / 0", f.StatusBarPanel2.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Save_WritesEachDownloadUnderThePattern()
+        Using web As New WebServer(Png(Color.Red), Png(Color.Blue))
+            Fresh("Default.reload=1", "Global.Number=4")
+            f = Start()
+            f.cSection.fileName = "<time_yyyy>_<no>_<tmpno>_<url>_<name>.<ex>"
+            f.ComboBox1.Text = web.Url & "cam.png"
+            f.CheckBox1.Checked = True
+            Dim year As String = Now.ToString("yyyy")
+            Dim second As String = Path.Combine(Folder, "Files", year & "_5_1_127.0.0.1_cam.png.png")
+            Assert.True(WaitFor(Function() File.Exists(second)), String.Join(", ", Directory.GetFiles("Files")))
+            Assert.Equal(Png(Color.Red), File.ReadAllBytes(Path.Combine(Folder, "Files", year & "_4_0_127.0.0.1_cam.png.png")))
+            Assert.Equal(Png(Color.Blue), File.ReadAllBytes(second))
+            f.CheckBox1.Checked = False
+            Assert.True(GlobalSetting.Number >= 6)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Save_WithoutAFolderStaysOff()
+        Fresh("Default.Save=False")
+        f = Start()
+        f.cSection.pass = ""
+        Raise(f.StatusBar1, "OnDoubleClick", EventArgs.Empty)
+        AssertStatus(f, "保存先が設定されていません")
+        Assert.False(CBool(Field(f, "_save")))
+    End Sub
+
+    <Fact>
+    Public Sub CorruptionCheck_ADownloadWithTheWrongLastBytesIsNeitherShownNorSaved()
+        Dim intact() As Byte = Png(Color.Red)
+        Dim broken() As Byte = intact.Take(intact.Length - 4).ToArray()
+        Using web As New WebServer(broken, intact)
+            Fresh("Default.reload=1", "Default.Check=True", "Default.Name=<tmpno>.<ex>")
+            f = Start()
+            f.ComboBox1.Text = web.Url & "cam.png"
+            f.CheckBox1.Checked = True
+            AssertStatus(f, "のイメージは破損しているため表示･保存しませんでした")
+            Assert.Null(f.PictureBox1.Image)
+            Assert.True(WaitFor(Function() File.Exists(Path.Combine(Folder, "Files", "0.png"))))
+            Assert.Equal(intact, File.ReadAllBytes(Path.Combine(Folder, "Files", "0.png")))
+            Assert.NotNull(f.PictureBox1.Image)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Wait_PausesSavingWhileTheImageStaysTheSame_AndResumesOnAChange()
+        Using web As New WebServer(Png(Color.Red))
+            Fresh("Default.reload=1", "Default.Wait=True", "Default.Wreload=3", "Default.Name=<tmpno>.<ex>")
+            f = Start()
+            f.ComboBox1.Text = web.Url & "cam.png"
+            f.CheckBox1.Checked = True
+            Assert.True(WaitFor(Function() f.StatusBarPanel6.Icon Is Field(f, "WaitingIcon")))
+            Dim requests As Integer = web.Requests
+            Assert.True(WaitFor(Function() web.Requests > requests + 1))
+            Assert.Equal(3, Directory.GetFiles("Files").Length)
+            AssertStatus(f, "しばらく更新されていないので一時停止します")
+
+            web.Bodies = {Png(Color.Blue)}
+            Assert.True(WaitFor(Function() f.StatusBarPanel6.Icon Is Field(f, "WaitIcon")))
+            Assert.True(WaitFor(Function() Directory.GetFiles("Files").Length = 4))
+            AssertStatus(f, "更新を確認しました")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Wait_TheContextMenuPausesByHand()
+        Fresh("Default.Wait=True")
+        f = Start()
+        f.MenuItem15.PerformClick()
+        AssertStatus(f, "イメージが更新されるまで待機します")
+        Assert.True(CBool(Field(f, "DoWait")))
+    End Sub
+    <Fact>
+    Public Sub Credentials_TheProfilesOrTheGlobalOnesAreSent()
+        Using web As New WebServer(Png(Color.Red)) With {.UserName = "user", .Password = "secret"}
+            Fresh("Default.reload=1", "Default.Save=False")
+            f = Start()
+            f.cSection.UseUsername = True
+            f.cSection.Username = "user"
+            f.cSection.UsePassword = True
+            f.cSection.Password = "secret"
+            f.ComboBox1.Text = web.Url & "cam.png"
+            f.CheckBox1.Checked = True
+            Assert.True(WaitFor(Function() f.StatusBarPanel2.Text = "1 / 1"), f.StatusBarPanel2.Text)
+            f.CheckBox1.Checked = False
+
+            f.cSection.UseUsername = False
+            f.cSection.UsePassword = False
+            GlobalSetting.UseCheck = True
+            GlobalSetting.UserName = "user"
+            GlobalSetting.Password = "secret"
+            f.CheckBox1.Checked = True
+            Assert.True(WaitFor(Function() f.StatusBarPanel2.Text = "1 / 1"), f.StatusBarPanel2.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Credentials_A401AsksAgain_OKRetriesWithWhatWasTyped_CancelThrows()
+        Using web As New WebServer(Png(Color.Red)) With {.UserName = "user", .Password = "secret"}
+            Fresh("Default.reload=1", "Default.Save=False")
+            f = Start()
+            f.cSection.UseUsername = True
+            f.cSection.Username = "user"
+            f.cSection.UsePassword = True
+            f.cSection.Password = "wrong"
+            f.ComboBox1.Text = web.Url & "cam.png"
+            Using answers As New Answers(New Action(Of Form)(Sub(prompt) CType(prompt, ImputForm).Cancel.PerformClick()))
+                Dim thrown = Assert.Throws(Of CredentialException)(Sub() f.CheckBox1.Checked = True)
+                Assert.Equal("認証エラー:アクセスできませんでした(401)", thrown.Message)
+            End Using
+            f.CheckBox1.Checked = False
+
+            Dim typed As New Action(Of Form)(Sub(prompt)
+                                                 Dim imput = CType(prompt, ImputForm)
+                                                 imput.Pass.Text = "secret"
+                                                 imput.OK.PerformClick()
+                                             End Sub)
+            Using answers As New Answers(typed)
+                f.CheckBox1.Checked = True
+            End Using
+            Assert.True(WaitFor(Function() f.StatusBarPanel2.Text = "1 / 1"), f.StatusBarPanel2.Text)
+        End Using
+    End Sub
+
+    ''' <summary>Fills the timer dialog (Form3) that the menu タイマー opens.</summary>
+    Private Sub SetTimer(ByVal start As Date?, ByVal finish As Date?)
+        Dim fill As New Action(Of Form)(Sub(dialog)
+                                            Dim timer = CType(dialog, Form3)
+                                            timer.CheckBox1.Checked = start.HasValue
+                                            timer.CheckBox2.Checked = finish.HasValue
+                                            If start.HasValue Then timer.DateTimePicker1.Value = start.Value : timer.DateTimePicker2.Value = start.Value
+                                            If finish.HasValue Then timer.DateTimePicker3.Value = finish.Value : timer.DateTimePicker4.Value = finish.Value
+                                            timer.OK.PerformClick()
+                                        End Sub)
+        Using answers As New Answers(fill)
+            f.MenuItem12.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Timer_WaitsForTheStartTime_AndStopsAtTheEndTime()
+        Using web As New WebServer(Png(Color.Red))
+            Fresh("Default.reload=1", "Default.Save=False")
+            f = Start()
+            f.ComboBox1.Text = web.Url & "cam.png"
+            Dim startAt As Date = Now.AddSeconds(3)
+            SetTimer(startAt, startAt.AddSeconds(3))
+            Assert.Same(Field(f, "ts"), f.StatusBarPanel4.Icon)
+            Assert.Same(Field(f, "es"), f.StatusBarPanel5.Icon)
+            f.CheckBox1.Checked = True
+            AssertStatus(f, " まで待機します")
+            Assert.Equal(0, web.Requests)
+
+            Assert.True(WaitFor(Function() web.Requests > 0))
+            Assert.True(Now >= startAt.AddSeconds(-1))
+            AssertStatus(f, "タイマーにより開始します")
+            Assert.True(WaitFor(Function() Not f.CheckBox1.Checked))
+            AssertStatus(f, "終了時刻を過ぎたのでプロセスを停止しました")
+            Dim requests As Integer = web.Requests
+            Pump(2000)
+            Assert.Equal(requests, web.Requests)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Timer_TheContextMenuStartsAtOnce_AndDropsTheEndTime()
+        Using web As New WebServer(Png(Color.Red))
+            Fresh("Default.reload=1", "Default.Save=False")
+            f = Start()
+            f.ComboBox1.Text = web.Url & "cam.png"
+            SetTimer(Now.AddHours(1), Now.AddSeconds(2))
+            f.CheckBox1.Checked = True
+            AssertStatus(f, " まで待機します")
+            f.MenuItem13.PerformClick()
+            f.MenuItem14.PerformClick()
+            Assert.Null(f.StatusBarPanel5.Icon)
+            Assert.True(WaitFor(Function() web.Requests > 0))
+            Pump(3000)
+            Assert.True(f.CheckBox1.Checked)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SavingOnOff_StatusBarDoubleClickAndContextMenu()
+        Fresh()
+        f = Start()
+        Raise(f.StatusBar1, "OnDoubleClick", EventArgs.Empty)
+        Assert.False(CBool(Field(f, "_save")))
+        Assert.Null(f.StatusBarPanel3.Icon)
+        AssertStatus(f, "保存プロセスを停止しました")
+        f.MenuItem11.PerformClick()
+        Assert.True(CBool(Field(f, "_save")))
+        Assert.Same(Field(f, "SaveIcon"), f.StatusBarPanel3.Icon)
+        AssertStatus(f, "保存プロセスを開始しました")
+    End Sub
+
+    <Fact>
+    Public Sub Zoom_ResizesAtOnce_AndScalesTheNextImageWithTheProfilesInterpolation()
+        Using web As New WebServer(Png(Color.Red))
+            Fresh("Default.reload=3", "Default.Save=False", "Default.FixBool=True", "Default.ImageFix=NearestNeighbor")
+            f = Start()
+            f.ComboBox1.Text = web.Url & "cam.png"
+            f.CheckBox1.Checked = True
+            Assert.True(WaitFor(Function() f.PictureBox1.Image IsNot Nothing AndAlso f.PictureBox1.Height = 240))
+            f.MenuItem19.PerformClick()
+            Assert.Equal(360, f.PictureBox1.Height)
+            Assert.True(WaitFor(Function() f.PictureBox1.Image.Size = New Size(600, 360)))
+            Assert.Equal(Drawing2D.InterpolationMode.NearestNeighbor, f.fixType)
+            f.MenuItem20.PerformClick()
+            Assert.Equal(240, f.PictureBox1.Height)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Window_TopmostAndOpacity_OnlyWhileActive()
+        Fresh()
+        f = Start()
+        f.MenuItem4.PerformClick()
+        Assert.True(f.TopMost)
+        f.MenuItem9.PerformClick()
+        Assert.Equal(0.25, f.Opacity, 2)
+        Assert.True(f.MenuItem9.Checked)
+        Assert.False(f.MenuItem6.Checked)
+        f.MenuItem27.PerformClick()
+        Raise(f, "OnActivated", EventArgs.Empty)
+        Assert.Equal(1.0, f.Opacity, 2)
+        Raise(f, "OnDeactivate", EventArgs.Empty)
+        Assert.Equal(0.25, f.Opacity, 2)
+        f.MenuItem4.PerformClick()
+        Assert.False(f.TopMost)
+    End Sub
+
+    <Fact>
+    Public Sub Tray_MinimisesToAnIconThatFollowsTheState_AndAClickRestores()
+        Using web As New WebServer(Png(Color.Red))
+            Fresh("Default.reload=1")
+            f = Start()
+            f.ComboBox1.Text = web.Url & "cam.png"
+            f.CheckBox1.Checked = True
+            f.MenuItem16.PerformClick()
+            Assert.False(f.ShowInTaskbar)
+            Assert.True(f.NotifyIcon1.Visible)
+            Assert.True(WaitFor(Function() f.NotifyIcon1.Icon Is Field(f, "SaveIcon")))
+            Raise(f.NotifyIcon1, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+            Assert.True(f.ShowInTaskbar)
+            Assert.False(f.NotifyIcon1.Visible)
+        End Using
+    End Sub
+End Class
