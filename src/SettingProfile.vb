@@ -171,7 +171,7 @@ Public Class SettingProfile
     End Property
     Public Property Showhtml() As Boolean
         Get
-            Return CBool(gi(""))
+            Return CBool(gi("Showhtml"))
         End Get
         Set(ByVal Value As Boolean)
             si(CStr(Value), "Showhtml")
@@ -314,10 +314,10 @@ Public Class SettingProfile
         Else
             found = True
         End If
-        If (gi("") = "falid") Then
+        If (gi("Showhtml") = "falid") Then
             Showhtml = True
         Else
-            Showhtml = CBool(gi(""))
+            Showhtml = CBool(gi("Showhtml"))
         End If
         Dim version As Single = Me.Ver
     End Sub
