@@ -93,13 +93,14 @@ End Module
 ''' <summary>
 ''' Answers the modal dialogs that open while it lives, in order: a DialogResult closes a message
 ''' box, a String is typed into an input box and confirmed, an Action(Of Form) does what it says.
-''' A dialog beyond the given answers is closed with OK. Texts holds every message box's text.
+''' A dialog beyond the given answers is closed with OK. Texts holds every message box's text,
+''' which also goes to standard output; Handled every dialog answered.
 ''' </summary>
 Public Class Answers
     Implements IDisposable
     Public ReadOnly Texts As New List(Of String)
     Private ReadOnly Pending As Queue(Of Object)
-    Private ReadOnly Handled As New List(Of Form)
+    Public ReadOnly Handled As New List(Of Form)
     Private WithEvents Ticker As New Timer With {.Interval = 100}
 
     Public Sub New(ParamArray answers() As Object)
@@ -112,7 +113,10 @@ Public Class Answers
             If Not dialog.Modal OrElse Not dialog.Visible OrElse Handled.Contains(dialog) Then Continue For
             Handled.Add(dialog)
             Dim answer As Object = If(Pending.Count > 0, Pending.Dequeue(), DialogResult.OK)
-            If dialog.GetType().Name = "MessageBoxForm" Then Texts.Add(CStr(Field(dialog, "msgbox_text")))
+            If dialog.GetType().Name = "MessageBoxForm" Then
+                Texts.Add(CStr(Field(dialog, "msgbox_text")))
+                Console.WriteLine(Texts.Last())
+            End If
             If TypeOf answer Is String Then
                 For Each box As Control In dialog.Controls
                     If TypeOf box Is TextBox Then box.Text = CStr(answer)
@@ -121,7 +125,7 @@ Public Class Answers
             ElseIf TypeOf answer Is DialogResult Then
                 dialog.DialogResult = CType(answer, DialogResult)
             Else
-                CType(answer, Action(Of Form))(dialog)
+                dialog.BeginInvoke(answer, dialog)
             End If
             Return
         Next

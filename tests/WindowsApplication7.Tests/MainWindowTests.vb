@@ -329,4 +329,133 @@ Public Class MainWindowTests
             Assert.False(f.NotifyIcon1.Visible)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub OpenSaveFolder_StartsExplorerOnTheFolder()
+        Dim bin As String = Path.Combine(Path.GetTempPath(), "explorer-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(bin)
+        Dim record As String = Path.Combine(bin, "args")
+        File.WriteAllText(Path.Combine(bin, "EXPLORER.EXE"), "#!/bin/sh" & vbLf & "printf '%s' ""$1"" > '" & record & "'" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(bin, "EXPLORER.EXE")).WaitForExit()
+        Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & Path.PathSeparator & searchPath)
+        Try
+            Fresh()
+            f = Start()
+            f.MenuItem17.PerformClick()
+            Assert.True(WaitFor(Function() File.Exists(record) AndAlso File.ReadAllText(record) <> ""))
+            Assert.Equal("/root,Files", File.ReadAllText(record))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", searchPath)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SwitchSection_ListsTheProfiles_AndAPickWhileRunningStartsAgainOnIt()
+        Using web As New WebServer(Png(Color.Red))
+            Fresh("Default.reload=1", "Default.Save=False")
+            f = Start()
+            Dim second As New SettingProfile("Second")
+            second.Initialize()
+            second.Save = False
+            f.ComboBox1.Text = web.Url & "cam.png"
+            f.CheckBox1.Checked = True
+            Raise(f.MenuItem23, "OnSelect", EventArgs.Empty)
+            Assert.Equal({"Default", "Second"}, f.MenuItem23.MenuItems.Cast(Of MenuItem)().Select(Function(item) item.Text))
+            Assert.True(f.MenuItem23.MenuItems(0).Checked)
+            Assert.False(f.MenuItem23.MenuItems(1).Checked)
+
+            f.MenuItem23.MenuItems(1).PerformClick()
+            Assert.Equal("ShortCapture   Section:Second", f.Text)
+            Assert.Equal("Second", f.cSection.SectionName)
+            Assert.True(f.CheckBox1.Checked)
+            AssertStatus(f, "Changing... Default -> Second")
+            Dim requests As Integer = web.Requests
+            Assert.True(WaitFor(Function() web.Requests > requests))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeleteSavedFiles_AsksThenDeletesTheFolderFiles()
+        Fresh()
+        f = Start()
+        Directory.CreateDirectory("Files")
+        File.WriteAllText(Path.Combine("Files", "a.png"), "a")
+        File.WriteAllText(Path.Combine("Files", "b.png"), "b")
+        Using answers As New Answers(DialogResult.No)
+            f.MenuItem28.PerformClick()
+        End Using
+        Assert.Equal(2, Directory.GetFiles("Files").Length)
+        Using answers As New Answers(DialogResult.Yes, DialogResult.OK)
+            f.MenuItem28.PerformClick()
+            Assert.Equal("削除しました", answers.Texts(1))
+        End Using
+        Assert.Empty(Directory.GetFiles("Files"))
+        Assert.Equal("Done!", f.StatusBarPanel2.Text)
+    End Sub
+
+    <Fact>
+    Public Sub QuickSave_ADoubleClickWritesTheLatestDownloadIntoQuickPass()
+        Using web As New WebServer(Png(Color.Red))
+            Fresh("Default.Save=False", "Global.QuickPass=Quick")
+            Directory.CreateDirectory("Quick")
+            Array.ForEach(Directory.GetFiles("Quick"), AddressOf File.Delete)
+            f = Start()
+            f.ComboBox1.Text = web.Url & "cam.png"
+            f.CheckBox1.Checked = True
+            Assert.True(WaitFor(Function() f.PictureBox1.Image IsNot Nothing))
+            Raise(f.PictureBox1, "OnDoubleClick", EventArgs.Empty)
+            Assert.Equal(Png(Color.Red), File.ReadAllBytes(Directory.GetFiles("Quick").Single()))
+            AssertStatus(f, "イメージをクイック保存しました")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CopyUrl_RightClickOnTheDisabledAddressBoxWhileRunning()
+        Using web As New WebServer(Png(Color.Red))
+            Fresh("Default.Save=False")
+            f = Start()
+            f.ComboBox1.Text = web.Url & "cam.png"
+            Dim shown As Boolean
+            ' The menu runs its own loop until its window hides; the user would pick 'URLのコピー' there.
+            AddHandler f.ContextMenu2.Popup, Sub()
+                                                 shown = True
+                                                 f.BeginInvoke(New MethodInvoker(Sub() CType(Field(f.ContextMenu2, "Wnd"), Control).Hide()))
+                                             End Sub
+            Raise(f.ComboBox1, "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
+            Assert.False(shown)
+            f.CheckBox1.Checked = True
+            Raise(f.ComboBox1, "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
+            Assert.True(shown)
+            f.MenuItem30.PerformClick()
+            Assert.Equal(web.Url & "cam.png", Clipboard.GetText())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Version_ShowsTheVersionMessage()
+        Fresh()
+        f = Start()
+        Using answers As New Answers()
+            f.MenuItem3.PerformClick()
+            Assert.Equal("ShortCapture v1.0", answers.Texts.Single())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Tooltips_PictureShowsTheCountsOrTheEndTime_StatusBarTheProfile()
+        Fresh()
+        f = Start()
+        Raise(f.PictureBox1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0))
+        Assert.Equal("トライ回数:0 成功回数:0 (0%)", f.ToolTip1.GetToolTip(f.PictureBox1))
+        f.UseEnd = True
+        f.EndTime = New Date(2030, 1, 2, 3, 4, 5)
+        Raise(f.PictureBox1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0))
+        Assert.Equal("終了時刻:" & f.EndTime.ToString, f.ToolTip1.GetToolTip(f.PictureBox1))
+
+        Raise(f.StatusBar1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0))
+        Dim tip As String = f.ToolTip1.GetToolTip(f.StatusBar1)
+        Assert.StartsWith("Files" & vbLf & "Section: Default" & vbCr, tip)
+        Assert.EndsWith("更新間隔:3秒  破損チェックなし  補間なし", tip)
+    End Sub
 End Class
