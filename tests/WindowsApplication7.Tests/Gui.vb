@@ -90,9 +90,20 @@ Module Gui
     End Function
 End Module
 
+''' <summary>A test class whose main window f is finished after each test.</summary>
+Public MustInherit Class WithMainWindow
+    Implements IDisposable
+    Protected f As Form1
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If f IsNot Nothing Then Finish(f)
+    End Sub
+End Class
+
 ''' <summary>
 ''' Answers the modal dialogs that open while it lives, in order: a DialogResult closes a message
-''' box, a String is typed into an input box and confirmed, an Action(Of Form) does what it says.
+''' box, a String is typed into an input box and confirmed, an Action(Of Form) does what it says
+''' once the dialog runs (so that it may open dialogs of its own, which are answered in turn).
 ''' A dialog beyond the given answers is closed with OK. Texts holds every message box's text,
 ''' which also goes to standard output; Handled every dialog answered.
 ''' </summary>

@@ -2,11 +2,20 @@ Imports WindowsApplication7
 
 ''' <summary>The jobs of the main window (Form1), each run as Form1.Main runs the program.</summary>
 Public Class MainWindowTests
-    Implements IDisposable
-    Private f As Form1
+    Inherits WithMainWindow
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If f IsNot Nothing Then Finish(f)
+    ''' <summary>Types the server's image address and ticks 開始.</summary>
+    Private Sub Capture(ByVal web As WebServer)
+        f.ComboBox1.Text = web.Url & "cam.png"
+        f.CheckBox1.Checked = True
+    End Sub
+
+    ''' <summary>Gives the profile in use the user name "user" and the password.</summary>
+    Private Sub ProfileCredentials(ByVal password As String)
+        f.cSection.UseUsername = True
+        f.cSection.Username = "user"
+        f.cSection.UsePassword = True
+        f.cSection.Password = password
     End Sub
 
     <Fact>
@@ -37,8 +46,7 @@ Public Class MainWindowTests
         Using web As New WebServer(Png(Color.Red))
             Fresh("Default.reload=1", "Default.Save=False")
             f = Start()
-            f.ComboBox1.Text = web.Url & "cam.png"
-            f.CheckBox1.Checked = True
+            Capture(web)
             Assert.True(WaitFor(Function() f.StatusBarPanel2.Text = "2 / 2"), f.StatusBarPanel2.Text)
             Assert.Equal(Png(Color.Red).Length, f.StatusBarPanel2.Value)
             Assert.Equal(New Size(400, 240), f.PictureBox1.Image.Size)
@@ -86,8 +94,7 @@ Public Class MainWindowTests
             Fresh("Default.reload=1", "Global.Number=4")
             f = Start()
             f.cSection.fileName = "<time_yyyy>_<no>_<tmpno>_<url>_<name>.<ex>"
-            f.ComboBox1.Text = web.Url & "cam.png"
-            f.CheckBox1.Checked = True
+            Capture(web)
             Dim year As String = Now.ToString("yyyy")
             Dim second As String = Path.Combine(Folder, "Files", year & "_5_1_127.0.0.1_cam.png.png")
             Assert.True(WaitFor(Function() File.Exists(second)), String.Join(", ", Directory.GetFiles("Files")))
@@ -115,8 +122,7 @@ Public Class MainWindowTests
         Using web As New WebServer(broken, intact)
             Fresh("Default.reload=1", "Default.Check=True", "Default.Name=<tmpno>.<ex>")
             f = Start()
-            f.ComboBox1.Text = web.Url & "cam.png"
-            f.CheckBox1.Checked = True
+            Capture(web)
             AssertStatus(f, "のイメージは破損しているため表示･保存しませんでした")
             Assert.Null(f.PictureBox1.Image)
             Assert.True(WaitFor(Function() File.Exists(Path.Combine(Folder, "Files", "0.png"))))
@@ -130,8 +136,7 @@ Public Class MainWindowTests
         Using web As New WebServer(Png(Color.Red))
             Fresh("Default.reload=1", "Default.Wait=True", "Default.Wreload=3", "Default.Name=<tmpno>.<ex>")
             f = Start()
-            f.ComboBox1.Text = web.Url & "cam.png"
-            f.CheckBox1.Checked = True
+            Capture(web)
             Assert.True(WaitFor(Function() f.StatusBarPanel6.Icon Is Field(f, "WaitingIcon")))
             Dim requests As Integer = web.Requests
             Assert.True(WaitFor(Function() web.Requests > requests + 1))
@@ -158,12 +163,8 @@ Public Class MainWindowTests
         Using web As New WebServer(Png(Color.Red)) With {.UserName = "user", .Password = "secret"}
             Fresh("Default.reload=1", "Default.Save=False")
             f = Start()
-            f.cSection.UseUsername = True
-            f.cSection.Username = "user"
-            f.cSection.UsePassword = True
-            f.cSection.Password = "secret"
-            f.ComboBox1.Text = web.Url & "cam.png"
-            f.CheckBox1.Checked = True
+            ProfileCredentials("secret")
+            Capture(web)
             Assert.True(WaitFor(Function() f.StatusBarPanel2.Text = "1 / 1"), f.StatusBarPanel2.Text)
             f.CheckBox1.Checked = False
 
@@ -182,10 +183,7 @@ Public Class MainWindowTests
         Using web As New WebServer(Png(Color.Red)) With {.UserName = "user", .Password = "secret"}
             Fresh("Default.reload=1", "Default.Save=False")
             f = Start()
-            f.cSection.UseUsername = True
-            f.cSection.Username = "user"
-            f.cSection.UsePassword = True
-            f.cSection.Password = "wrong"
+            ProfileCredentials("wrong")
             f.ComboBox1.Text = web.Url & "cam.png"
             Using answers As New Answers(New Action(Of Form)(Sub(prompt) CType(prompt, ImputForm).Cancel.PerformClick()))
                 Dim thrown = Assert.Throws(Of CredentialException)(Sub() f.CheckBox1.Checked = True)
@@ -282,8 +280,7 @@ Public Class MainWindowTests
         Using web As New WebServer(Png(Color.Red))
             Fresh("Default.reload=3", "Default.Save=False", "Default.FixBool=True", "Default.ImageFix=NearestNeighbor")
             f = Start()
-            f.ComboBox1.Text = web.Url & "cam.png"
-            f.CheckBox1.Checked = True
+            Capture(web)
             Assert.True(WaitFor(Function() f.PictureBox1.Image IsNot Nothing AndAlso f.PictureBox1.Height = 240))
             f.MenuItem19.PerformClick()
             Assert.Equal(360, f.PictureBox1.Height)
@@ -318,8 +315,7 @@ Public Class MainWindowTests
         Using web As New WebServer(Png(Color.Red))
             Fresh("Default.reload=1")
             f = Start()
-            f.ComboBox1.Text = web.Url & "cam.png"
-            f.CheckBox1.Checked = True
+            Capture(web)
             f.MenuItem16.PerformClick()
             Assert.False(f.ShowInTaskbar)
             Assert.True(f.NotifyIcon1.Visible)
@@ -358,8 +354,7 @@ Public Class MainWindowTests
             Dim second As New SettingProfile("Second")
             second.Initialize()
             second.Save = False
-            f.ComboBox1.Text = web.Url & "cam.png"
-            f.CheckBox1.Checked = True
+            Capture(web)
             Raise(f.MenuItem23, "OnSelect", EventArgs.Empty)
             Assert.Equal({"Default", "Second"}, f.MenuItem23.MenuItems.Cast(Of MenuItem)().Select(Function(item) item.Text))
             Assert.True(f.MenuItem23.MenuItems(0).Checked)
@@ -401,8 +396,7 @@ Public Class MainWindowTests
             Directory.CreateDirectory("Quick")
             Array.ForEach(Directory.GetFiles("Quick"), AddressOf File.Delete)
             f = Start()
-            f.ComboBox1.Text = web.Url & "cam.png"
-            f.CheckBox1.Checked = True
+            Capture(web)
             Assert.True(WaitFor(Function() f.PictureBox1.Image IsNot Nothing))
             Raise(f.PictureBox1, "OnDoubleClick", EventArgs.Empty)
             Assert.Equal(Png(Color.Red), File.ReadAllBytes(Directory.GetFiles("Quick").Single()))

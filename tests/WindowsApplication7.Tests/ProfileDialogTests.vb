@@ -2,12 +2,7 @@ Imports WindowsApplication7
 
 ''' <summary>The jobs of the profile dialog (Form4), opened over the running main window.</summary>
 Public Class ProfileDialogTests
-    Implements IDisposable
-    Private f As Form1
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If f IsNot Nothing Then Finish(f)
-    End Sub
+    Inherits WithMainWindow
 
     ''' <summary>Starts the main window with a second profile "Second" beside "Default".</summary>
     Private Sub StartWithTwoProfiles(ParamArray edits() As String)

@@ -2,12 +2,7 @@ Imports WindowsApplication7
 
 ''' <summary>The Setting dialog (job 27), on the profile in use.</summary>
 Public Class SettingDialogTests
-    Implements IDisposable
-    Private f As Form1
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If f IsNot Nothing Then Finish(f)
-    End Sub
+    Inherits WithMainWindow
 
     <Fact>
     Public Sub OKWritesEveryControlIntoTheProfile_CancelWritesNothing()
