@@ -77,15 +77,20 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub Capture_ADownloadErrorIsShownAndCountedAsATry()
-        Fresh("Default.reload=1")
+    Public Sub Capture_AFileAddress_AnErrorIsShownAndCountedAsATry_UntilTheFileIsThere()
+        Fresh("Default.reload=1", "Default.Save=False")
         f = Start()
-        Dim missing As String = Path.Combine(Folder, "missing.png")
-        f.ComboBox1.Text = New Uri(missing).AbsoluteUri
+        Dim image As String = Path.Combine(Folder, "file.png")
+        File.Delete(image)
+        f.ComboBox1.Text = New Uri(image).AbsoluteUri
         f.CheckBox1.Checked = True
-        AssertStatus(f, "missing.png")
+        AssertStatus(f, "file.png")
         Assert.StartsWith("0 / ", f.StatusBarPanel2.Text)
         Assert.NotEqual("0 / 0", f.StatusBarPanel2.Text)
+
+        File.WriteAllBytes(image, Png(Color.Blue))
+        Assert.True(WaitFor(Function() f.StatusBarPanel2.Text.StartsWith("1 / ")), f.StatusBarPanel2.Text)
+        Assert.NotNull(f.PictureBox1.Image)
     End Sub
 
     <Fact>
