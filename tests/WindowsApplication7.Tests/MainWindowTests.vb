@@ -123,13 +123,15 @@ Public Class MainWindowTests
     <Fact>
     Public Sub CorruptionCheck_ADownloadWithTheWrongLastBytesIsNeitherShownNorSaved()
         Dim intact() As Byte = Png(Color.Red)
-        Dim broken() As Byte = intact.Take(intact.Length - 4).ToArray()
-        Using web As New WebServer(broken, intact)
+        Using web As New WebServer(intact.Take(intact.Length - 4).ToArray())
             Fresh("Default.reload=1", "Default.Check=True", "Default.Name=<tmpno>.<ex>")
             f = Start()
             Capture(web)
             AssertStatus(f, "のイメージは破損しているため表示･保存しませんでした")
             Assert.Null(f.PictureBox1.Image)
+            Assert.Empty(Directory.GetFiles("Files"))
+
+            web.Bodies = {intact}
             Assert.True(WaitFor(Function() File.Exists(Path.Combine(Folder, "Files", "0.png"))))
             Assert.Equal(intact, File.ReadAllBytes(Path.Combine(Folder, "Files", "0.png")))
             Assert.NotNull(f.PictureBox1.Image)
@@ -234,8 +236,8 @@ Public Class MainWindowTests
             Assert.Same(Field(f, "ts"), f.StatusBarPanel4.Icon)
             Assert.Same(Field(f, "es"), f.StatusBarPanel5.Icon)
             f.CheckBox1.Checked = True
-            AssertStatus(f, " まで待機します")
             Assert.Equal(0, web.Requests)
+            AssertStatus(f, " まで待機します")
 
             Assert.True(WaitFor(Function() web.Requests > 0))
             Assert.True(Now >= startAt.AddSeconds(-1))
