@@ -3,7 +3,7 @@ Imports System.IO
 
 ''' <summary>
 ''' An INI file held in memory: read when it is made, written back to the same file when the
-''' program ends. A missing file starts empty.
+''' program ends. A missing file starts empty and is not written.
 ''' </summary>
 Public Class IniIOControl
     ''' <summary>The sections in the file's order, each a Hashtable of key to value.</summary>
@@ -24,8 +24,8 @@ Public Class IniIOControl
                     section(line.Substring(0, split)) = line.Substring(split + 1)
                 End If
             Next
+            AddHandler AppDomain.CurrentDomain.ProcessExit, AddressOf WriteBack
         End If
-        AddHandler AppDomain.CurrentDomain.ProcessExit, AddressOf WriteBack
     End Sub
 
     Private Sub WriteBack(ByVal sender As Object, ByVal e As EventArgs)

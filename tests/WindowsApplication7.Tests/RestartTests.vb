@@ -21,7 +21,10 @@ Public Class RestartTests
         For Each name As String In Directory.GetFiles(Folder)
             If Path.GetFileName(name) <> "Setting.ini" Then File.Copy(name, Path.Combine(copy, Path.GetFileName(name)))
         Next
-        Assert.Equal("Setting.iniファイルが見つかりません", Run(copy, "missing").Trim())
+        For Each start As Integer In {1, 2}
+            Assert.Equal("Setting.iniファイルが見つかりません", Run(copy, "missing").Trim())
+        Next
+        Assert.False(File.Exists(Path.Combine(copy, "Setting.ini")))
     End Sub
 
     <Fact>
