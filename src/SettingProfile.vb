@@ -330,6 +330,9 @@ Public Class SettingProfile
         pass = IniControl.GetPath() + "\Files"
         reload = 3
         Save = True
+        Docking = False
+        DHeight = 0
+        DWidth = 0
         Show = False
         Wait = False
         fileName = "<time_F>.<ex>"

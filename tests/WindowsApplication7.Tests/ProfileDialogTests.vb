@@ -49,7 +49,7 @@ Public Class ProfileDialogTests
 
     <Fact>
     Public Sub Create_ANewProfileWithDefaultsOrACopyOfTheSelected_ThenItsSettingDialog()
-        Fresh("Default.reload=9")
+        Fresh()
         f = Start()
         Dim dialog As Form4 = OpenProfiles()
         Dim edited As New List(Of String)
@@ -57,13 +57,20 @@ Public Class ProfileDialogTests
                                                     edited.Add(setting.Text)
                                                     setting.Close()
                                                 End Sub)
-        Using answers As New Answers("Fresh", closeSetting)
+        Dim editFresh As New Action(Of Form)(Sub(setting)
+                                                 edited.Add(setting.Text)
+                                                 Assert.Equal(3, CType(setting, Setting).Num_ReloadSpan.Value)
+                                                 CType(setting, Setting).Num_ReloadSpan.Value = 9
+                                                 CType(setting, Setting).OK.PerformClick()
+                                             End Sub)
+        Using answers As New Answers("Fresh", editFresh)
             dialog.Button3.PerformClick()
         End Using
-        Assert.Equal(3, New SettingProfile("Fresh").reload)
+        Assert.Equal(9, New SettingProfile("Fresh").reload)
 
+        ' 継承 of a profile that 作成 made.
         dialog.CheckBox1.Checked = True
-        dialog.ListView1.Items(0).Selected = True
+        dialog.ListView1.Items(1).Selected = True
         Using answers As New Answers("Copy", closeSetting)
             dialog.Button3.PerformClick()
         End Using
