@@ -194,6 +194,8 @@ Public Class Form1
             For i As Integer = 1 To ComboBox1.Items.Count - 1
                 NewArray(i) = ComboBox1.Items(i)
             Next
+            ComboBox1.Items.Clear()
+            ComboBox1.Items.AddRange(NewArray)
 
             Return
         End If

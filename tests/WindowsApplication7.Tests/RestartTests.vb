@@ -29,7 +29,7 @@ Public Class RestartTests
 
     <Fact>
     Public Sub Exit_WritesTheWindowHistoryAndSection_AndTheNextStartRestoresThem()
-        Fresh()
+        Fresh(Enumerable.Range(0, 10).Select(Function(key) "URL." & key & "=http://127.0.0.1/" & key & ".png").ToArray())
         Run(Folder, "exit")
         Dim typed As String = New Uri(Path.Combine(Folder, "typed.png")).AbsoluteUri
         Dim written As String() = File.ReadAllLines(Path.Combine(Folder, "Setting.ini"))
