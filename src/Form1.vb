@@ -1326,10 +1326,10 @@ Public Class Form1
         Status1("URLをクリップボードにコピーしました")
     End Sub
 
-    Private Sub ComboBox1_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ComboBox1.MouseUp
+    Private Sub ComboBox1_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
         ' The URL copy menu only appears on right click while the address box is disabled, that
-        ' is, while running.
-        If ComboBox1.Enabled = False And e.Button = Windows.Forms.MouseButtons.Right Then
+        ' is, while running. A disabled box gets no mouse events: the form gets them.
+        If ComboBox1.Enabled = False And e.Button = Windows.Forms.MouseButtons.Right And ComboBox1.Bounds.Contains(e.Location) Then
             ContextMenu2.Show(Me, New Point(e.X, e.Y))
         End If
     End Sub

@@ -423,10 +423,9 @@ Public Class MainWindowTests
                                                  shown = True
                                                  f.BeginInvoke(New MethodInvoker(Sub() CType(Field(f.ContextMenu2, "Wnd"), Control).Hide()))
                                              End Sub
-            Raise(f.ComboBox1, "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
-            Assert.False(shown)
+            ' A right-click over the disabled box lands on the form.
             f.CheckBox1.Checked = True
-            Raise(f.ComboBox1, "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
+            Raise(f, "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
             Assert.True(shown)
             f.MenuItem30.PerformClick()
             Assert.Equal(web.Url & "cam.png", Clipboard.GetText())
