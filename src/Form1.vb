@@ -381,7 +381,7 @@ Public Class Form1
             Exit Sub
         End If
 
-        If Not System.IO.Directory.Exists(cSection.pass) Then System.IO.Directory.CreateDirectory(cSection.pass)
+        If cSection.pass <> "" AndAlso Not System.IO.Directory.Exists(cSection.pass) Then System.IO.Directory.CreateDirectory(cSection.pass)
 
         Status2()
 

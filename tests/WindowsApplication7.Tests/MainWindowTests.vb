@@ -118,6 +118,16 @@ Public Class MainWindowTests
         Raise(f.StatusBar1, "OnDoubleClick", EventArgs.Empty)
         AssertStatus(f, "保存先が設定されていません")
         Assert.False(CBool(Field(f, "_save")))
+
+        ' 開始 without a folder still captures and shows the image, unsaved.
+        Dim image As String = Path.Combine(Folder, "file.png")
+        File.WriteAllBytes(image, Png(Color.Blue))
+        Dim files() As String = Directory.GetFiles(Folder, "*", SearchOption.AllDirectories)
+        f.ComboBox1.Text = New Uri(image).AbsoluteUri
+        f.CheckBox1.Checked = True
+        Assert.True(WaitFor(Function() f.PictureBox1.Image IsNot Nothing))
+        Assert.False(CBool(Field(f, "_save")))
+        Assert.Equal(files, Directory.GetFiles(Folder, "*", SearchOption.AllDirectories))
     End Sub
 
     <Fact>
