@@ -870,7 +870,7 @@ Public Class Form1
             Dim dr As New System.IO.DirectoryInfo(cSection.pass)
 
             Dim f() As System.IO.FileInfo = dr.GetFiles
-            StatusBarPanel2.Maximum = f.Length - 1
+            StatusBarPanel2.Maximum = Math.Max(f.Length, 1)
 
             For i As Integer = 0 To f.Length - 1
                 f(i).Delete()

@@ -404,6 +404,20 @@ Public Class MainWindowTests
         End Using
         Assert.Empty(Directory.GetFiles("Files"))
         Assert.Equal("Done!", f.StatusBarPanel2.Text)
+
+        ' One file, then none: the progress bar's bounds must still differ, or its drawing throws and
+        ' takes the window away.
+        File.WriteAllText(Path.Combine("Files", "a.png"), "a")
+        For Each count As Integer In {1, 0}
+            f.StatusBarPanel2.Text = ""
+            Using answers As New Answers(DialogResult.Yes, DialogResult.OK)
+                f.MenuItem28.PerformClick()
+                Assert.Equal("削除しました", answers.Texts(1))
+            End Using
+            Assert.Empty(Directory.GetFiles("Files"))
+            Assert.Equal("Done!", f.StatusBarPanel2.Text)
+            Assert.True(f.Visible)
+        Next
     End Sub
 
     <Fact>
