@@ -32,8 +32,8 @@ Public Class navWebForDotNET
         'Username = "" の場合、ファイルDLのためskipする
         If Username <> "" Then
             ' Each pass tries the current name and password. On a 401 it asks for new ones and
-            ' tries again. It stops only on a file response, on status 200, or when the dialog is
-            ' cancelled.
+            ' tries again. It stops on a file response, on any other HTTP status, or when the
+            ' dialog is cancelled.
             While True
                 req.Credentials = New Net.NetworkCredential(Username, Password)
                 ' A 401 comes as a WebException; its response is read like any other.
@@ -68,8 +68,8 @@ Public Class navWebForDotNET
                         Password = imput.Pass.Text                                  '入力された新しいパスワードをセット
                         ' A request is sent only once, so the next pass makes a new one.
                         req = Net.WebRequest.Create(Url)
-                    ElseIf DirectCast(res, Net.HttpWebResponse).StatusCode = 200 Then
-                        '確認完了
+                    Else
+                        '確認完了 (Readfile refuses a status other than 200)
                         Me.Credential = New Net.NetworkCredential(Username, Password)   '認証情報を取得
                         ' Credential is set only here. After a file response or with no user name
                         ' it stays Nothing.
@@ -146,7 +146,9 @@ Public Class navWebForDotNET
         Dim res As Net.WebResponse = req.GetResponse()
         If Me.ReqsetType = TYPE_HTTP_WEB_RESPONSE Then
             If DirectCast(res, Net.HttpWebResponse).StatusCode <> 200 Then
-                Throw New Net.WebException("Httpエラー: " & DirectCast(res, Net.HttpWebResponse).StatusDescription)
+                Dim description As String = DirectCast(res, Net.HttpWebResponse).StatusDescription
+                res.Close()
+                Throw New Net.WebException("Httpエラー: " & description)
             End If
         End If
 

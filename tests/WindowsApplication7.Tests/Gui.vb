@@ -148,13 +148,14 @@ Public Class Answers
 End Class
 
 ''' <summary>
-''' A web server on 127.0.0.1: each request gets the next of the Bodies (the last one repeats). With a user name it asks for Basic authentication and refuses other credentials.
+''' A web server on 127.0.0.1: each request gets the next of the Bodies (the last one repeats). With a user name it asks for Basic authentication and refuses other credentials. A Status other than 200 is answered without a body.
 ''' </summary>
 Public Class WebServer
     Implements IDisposable
     Public ReadOnly Url As String
     Public Requests As Integer
     Public UserName, Password As String
+    Public Status As Integer = 200
     Public Bodies As Byte()()
     Private ReadOnly Listener As New HttpListener
 
@@ -187,6 +188,11 @@ Public Class WebServer
                     context.Response.Close()
                     Continue While
                 End If
+            End If
+            If Status <> 200 Then
+                context.Response.StatusCode = Status
+                context.Response.Close()
+                Continue While
             End If
             Dim body() As Byte = Bodies(Math.Min(Requests, Bodies.Length - 1))
             Threading.Interlocked.Increment(Requests)

@@ -192,6 +192,13 @@ Public Class MainWindowTests
             GlobalSetting.Password = "secret"
             f.CheckBox1.Checked = True
             Assert.True(WaitFor(Function() f.StatusBarPanel2.Text = "1 / 1"), f.StatusBarPanel2.Text)
+
+            ' Another success than 200 (204, no content) is a failed try, not a new login.
+            f.CheckBox1.Checked = False
+            web.Status = 204
+            f.CheckBox1.Checked = True
+            AssertStatus(f, "Httpエラー")
+            Assert.Equal("0 / 1", f.StatusBarPanel2.Text)
         End Using
     End Sub
 
