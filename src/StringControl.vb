@@ -26,6 +26,8 @@ Public Class StringControl
     Private WaitSpan As Integer
     'コントロールウェイトを行っているスレッドを停止するためのフラグ
     Private DisposeFlag As Boolean = False
+    ' The thread that Start made last. An older one ends at its next pass.
+    Private Thr As System.Threading.Thread
 
     Private ClearSpan As Integer
 
@@ -56,7 +58,9 @@ Public Class StringControl
     ''' </summary>
     ''' <param name="Str">追加する予定のString</param>
     Public Sub Add(ByVal Str As String)
-        ShowArray.Add(Str)
+        SyncLock lockobject
+            ShowArray.Add(Str)
+        End SyncLock
     End Sub
     Private Sub ShowThread()
         Do
@@ -73,23 +77,26 @@ Public Class StringControl
                 zerocount = 0
 
                 'ShowArrayの内容をComboBoxに追加する
-                Dim StrArray(ShowArray.Capacity - 1) As String
-                Dim tmpArray As New ArrayList
-                ShowArray.CopyTo(StrArray)
+                ' Add and Clear wait until the first string is taken off the list.
+                SyncLock lockobject
+                    Dim StrArray(ShowArray.Capacity - 1) As String
+                    Dim tmpArray As New ArrayList
+                    ShowArray.CopyTo(StrArray)
 
-                TDelegate.Invoke(Me, StrArray(0))
+                    TDelegate.Invoke(Me, StrArray(0))
 
-                If ShowArray.Count > 1 Then
-                    tmpArray.AddRange(ShowArray.GetRange(1, ShowArray.Count - 1))
-                Else
-                    tmpArray.Clear()
-                End If
-                ShowArray = tmpArray
+                    If ShowArray.Count > 1 Then
+                        tmpArray.AddRange(ShowArray.GetRange(1, ShowArray.Count - 1))
+                    Else
+                        tmpArray.Clear()
+                    End If
+                    ShowArray = tmpArray
+                End SyncLock
 
                 'WaitSpan分待機する
                 System.Threading.Thread.Sleep(WaitSpan)
             End If
-        Loop Until DisposeFlag
+        Loop Until DisposeFlag OrElse Thr IsNot System.Threading.Thread.CurrentThread
     End Sub
 
     ''' <summary>
@@ -97,7 +104,7 @@ Public Class StringControl
     ''' </summary>
     Public Sub Start()
         DisposeFlag = False
-        Dim Thr As New System.Threading.Thread(AddressOf ShowThread)
+        Thr = New System.Threading.Thread(AddressOf ShowThread)
         Thr.Start()
     End Sub
     ''' <summary>
@@ -110,7 +117,9 @@ Public Class StringControl
     End Function
 
     Public Sub Clear()
-        ShowArray.Clear()
+        SyncLock lockobject
+            ShowArray.Clear()
+        End SyncLock
     End Sub
 
 End Class
