@@ -67,11 +67,11 @@ Public Class PanelDrawing : Inherits StatusBarPanel
         ' DrawItem fires for every owner-drawn panel on the bar. Only this panel is drawn here.
         If sbevent.Panel.Equals(Me) Then
             '幅の割合を計算
-            Dim rate As Integer = Me.Value * (sbevent.Bounds.Width / (Me.maximum - Me.minimum))
+            Dim rate As Integer = (Me.Value - Me.minimum) * (sbevent.Bounds.Width / (Me.maximum - Me.minimum))
             '色を決定
             Dim myBrush As SolidBrush = New SolidBrush(Me.FaceColor)
             '四角を描画する
-            sbevent.Graphics.FillRectangle(myBrush, sbevent.Bounds.X, sbevent.Bounds.Y + CInt(sbevent.Bounds.Height / 4) * 3, rate, sbevent.Bounds.Y + sbevent.Bounds.Height)
+            sbevent.Graphics.FillRectangle(myBrush, sbevent.Bounds.X, sbevent.Bounds.Y + CInt(sbevent.Bounds.Height / 4) * 3, rate, sbevent.Bounds.Height - CInt(sbevent.Bounds.Height / 4) * 3)
             '後処理
             myBrush.Dispose()
 
