@@ -8,13 +8,14 @@ Public Class WaitArrayList
     End Sub
     Public Overrides Function Add(ByVal value As Object) As Integer
         If Capacity > Count Then
-            MyBase.Add(value)
+            Return MyBase.Add(value)
         Else
             Dim tmp(Count - 1) As Object
             Array.Copy(Me.ToArray, 1, tmp, 0, tmp.Length - 1)
             tmp(Count - 1) = value
             Me.Clear()
             Me.AddRange(tmp)
+            Return Count - 1
         End If
 
     End Function
