@@ -128,7 +128,7 @@ Module IniControl
             Dim str As String
             Dim names As String
             '全てのテキストを代入
-            Dim reader As New System.IO.StreamReader(Filename)
+            Dim reader As New System.IO.StreamReader(GetPath() & "\" & Filename)
             str = reader.ReadToEnd
             reader.Close()
 
@@ -146,6 +146,7 @@ Module IniControl
                 End Select
             Next
 
+            If names = "" Then Return New String() {}
             '最後に余分に書き足しているNullCharを一つ削除して
             Return names.Remove(names.Length - 1, 1).Split(ControlChars.NullChar)
         End If
@@ -162,9 +163,8 @@ Module IniControl
         If filename = INI_FILENAME Then
             ini.Sections.Remove(Section)
         Else
-            ' A Nothing key removes the whole section; as in the reader, the path is not joined
-            ' with GetPath.
-            Return WritePrivateProfileStringA(Section, Nothing, Nothing, filename)
+            ' A Nothing key removes the whole section.
+            Return WritePrivateProfileStringA(Section, Nothing, Nothing, GetPath() & "\" & filename)
         End If
     End Function
 
