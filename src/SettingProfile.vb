@@ -251,7 +251,7 @@ Public Class SettingProfile
         Get
             Dim tmp As String = gi("Timeout")
             If tmp = "falid" Then
-                si(CStr(0), "Timeout")
+                si(CStr(5 * 60 * 1000), "Timeout")
                 Return 5 * 60 * 1000
             Else
                 Return CInt(tmp)
@@ -354,7 +354,7 @@ Public Class SettingProfile
     End Sub
     Private Sub pvUpdate()
         Dim Str As String
-        If StringUse = True Then
+        If StringUse = False Then
         Else
             Str = fileString
         End If
