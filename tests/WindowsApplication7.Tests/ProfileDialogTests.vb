@@ -68,13 +68,16 @@ Public Class ProfileDialogTests
         End Using
         Assert.Equal(9, New SettingProfile("Fresh").reload)
 
-        ' 継承 of a profile that 作成 made.
+        ' 継承 of a profile that 作成 made; reading the source back keeps its stored values.
+        Dim source As New SettingProfile("Fresh")
+        source.Showhtml = False
         dialog.CheckBox1.Checked = True
         dialog.ListView1.Items(1).Selected = True
         Using answers As New Answers("Copy", closeSetting)
             dialog.Button3.PerformClick()
         End Using
         Assert.Equal(9, New SettingProfile("Copy").reload)
+        Assert.False(New SettingProfile("Copy").Showhtml)
         Assert.Equal({"Fresh", "Copy"}, edited)
         Assert.Equal(3, dialog.ListView1.Items.Count)
 
