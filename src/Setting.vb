@@ -120,8 +120,8 @@ Public Class Setting
             ByVal sender As System.Object, _
             ByVal e As System.EventArgs) _
             Handles But_FolderBrowse.Click
-        FolderBrowserDialog1.ShowDialog()
-        ' An empty path leaves the current save folder as it is.
+        ' Cancel or an empty path leaves the current save folder as it is.
+        If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         If FolderBrowserDialog1.SelectedPath = "" Then Exit Sub
 
         Me.Tex_SavePass.Text = FolderBrowserDialog1.SelectedPath
@@ -185,10 +185,10 @@ Public Class Setting
             ByVal e As System.EventArgs) _
             Handles But_help.Click
 
-        ' A relative name, resolved against the current working directory, not the program folder.
-        If File.Exists("pattern.html") Then
+        ' The page lies in the program folder, whatever the working directory.
+        If File.Exists(IniControl.GetPath & "\pattern.html") Then
 
-            Process.Start("pattern.html")
+            Process.Start(IniControl.GetPath & "\pattern.html")
 
         Else
 
@@ -265,7 +265,7 @@ Public Class Setting
 
         Lab_ExampleShow.Text = FileNameClass.ForShowString(Tex_SourceText.Text, Arg)
 
-        If pvStrContains(Lab_ExampleShow.Text, "\"c, "/"c, ":"c, "*"c, "?"c, ">"c, "<"c, "&"c, "|"c, """"c) Then
+        If pvStrContains(Lab_ExampleShow.Text, "\"c, "/"c, ":"c, "*"c, "?"c, ">"c, "<"c, "|"c, """"c) Then
             Lab_mustntuse.Text = "\ / : * ? < > "" | はファイル名では使用できません"
         Else
             Lab_mustntuse.Text = ""
