@@ -262,7 +262,7 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        If Not System.IO.File.Exists("Setting.ini") Then
+        If Not System.IO.File.Exists(IniControl.GetPath & "\Setting.ini") Then
             MsgBox("Setting.iniファイルが見つかりません", MsgBoxStyle.Critical)
             End
         End If
