@@ -51,6 +51,7 @@ Public Class Form4
         If Not cSection.found Then
             cSection = tmpSettingProfile(0)
             Label2.Text = cSection.SectionName
+            ColoringUsingSection()
             MsgBox("選択中のセクションが見つからなかったため、先頭のセクションに設定しました", MsgBoxStyle.Information)
         End If
 
