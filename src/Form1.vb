@@ -409,6 +409,7 @@ Public Class Form1
             ' the immediate path.
             If UseStart Then
                 Status1(StartTime.ToString & " まで待機します")  '開始時刻を過ぎていないので
+                StopTimer = False
                 t.Start()
                 t.IsBackground = True
                 MenuItem13.Enabled = UseStart
@@ -471,6 +472,8 @@ Public Class Form1
             'コントロールの有効化
             ComboBox1.Enabled = True
             MenuItem1.Enabled = True
+            ' A wait for the start time ends without starting.
+            StopTimer = True
 
             ' Each start uses a different flag, and stopping clears the flag of the run started
             ' last. Example: doint starts at 1, so the first start watches "doing" and bumps doint
