@@ -771,7 +771,10 @@ Public Class Form1
             CheckIcon()
         End If
 
-        DownTotal += 1
+        ' Ticks may overlap here, so the count is raised under a lock.
+        SyncLock lockobject
+            DownTotal += 1
+        End SyncLock
         Status2()
 
         GC.Collect()
