@@ -990,6 +990,8 @@ Public Class Form1
     Private Sub StatusBar1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StatusBar1.DoubleClick
         If Save = False Then
             Save = True
+            ' Without a save folder the setter refuses.
+            If Not Save Then Exit Sub
             If cSection.Wait Then EndWait = True
 
             StatusBarPanel3.Icon = SaveIcon
