@@ -1323,7 +1323,7 @@ Public Class Form1
 
         ' The quick-save name is the current time with ":" and "/" replaced by "-", and it has no
         ' extension.
-        Dim fs As New System.IO.FileStream(GlobalSetting.QuickPass & "\" & DateAndTime.Now.ToString.Replace(":", "-").Replace("/", "-"), FileMode.OpenOrCreate)
+        Dim fs As New System.IO.FileStream(GlobalSetting.QuickPass & "\" & DateAndTime.Now.ToString.Replace(":", "-").Replace("/", "-"), FileMode.Create)
         fs.Write(B, 0, B.Length)
         Status1(DateAndTime.Now.ToString & "イメージをクイック保存しました")
         fs.Close()
