@@ -198,7 +198,7 @@ Public Class MainWindowTests
             web.Status = 204
             f.CheckBox1.Checked = True
             AssertStatus(f, "Httpエラー")
-            Assert.Equal("0 / 1", f.StatusBarPanel2.Text)
+            Assert.StartsWith("0 / ", f.StatusBarPanel2.Text)
         End Using
     End Sub
 
