@@ -405,17 +405,13 @@ Public Class MainWindowTests
             f.MenuItem28.PerformClick()
         End Using
         Assert.Equal(2, Directory.GetFiles("Files").Length)
-        Using answers As New Answers(DialogResult.Yes, DialogResult.OK)
-            f.MenuItem28.PerformClick()
-            Assert.Equal("削除しました", answers.Texts(1))
-        End Using
-        Assert.Empty(Directory.GetFiles("Files"))
-        Assert.Equal("Done!", f.StatusBarPanel2.Text)
 
-        ' One file, then none: the progress bar's bounds must still differ, or its drawing throws and
-        ' takes the window away.
-        File.WriteAllText(Path.Combine("Files", "a.png"), "a")
-        For Each count As Integer In {1, 0}
+        ' Two files, one, then none: with one or none the progress bar's bounds must still differ,
+        ' or its drawing throws and takes the window away.
+        For Each count As Integer In {2, 1, 0}
+            For Each name As String In {"a.png", "b.png"}.Take(count)
+                File.WriteAllText(Path.Combine("Files", name), name)
+            Next
             f.StatusBarPanel2.Text = ""
             Using answers As New Answers(DialogResult.Yes, DialogResult.OK)
                 f.MenuItem28.PerformClick()
