@@ -860,7 +860,7 @@ Public Class Form1
         Form1_Closed(Nothing, Nothing)
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem28.Click
+    Private Sub MenuItem28_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem28.Click
         Dim re As MsgBoxResult = MsgBox("保存先ディレクトリ(" & cSection.pass & ")の全てのファイルを完全に削除します。よろしいですか？(サブディレクトリとその中のファイルは削除されません)", MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo)
         If re = MsgBoxResult.Yes Then
             StatusBarPanel2.Text = ""
@@ -939,7 +939,7 @@ Public Class Form1
     ''' <summary>
     ''' With MenuItem27 checked, the form is opaque while active. Deactivate restores OpacityValue.
     ''' </summary>
-    Private Sub Form1_MouseMove(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub Form1_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         If MenuItem27.Checked Then
             Opacity = 1
         Else
@@ -947,7 +947,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub Form1_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
+    Private Sub Form1_Deactivate(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
         Opacity = OpacityValue
     End Sub
 
@@ -1334,7 +1334,7 @@ Public Class Form1
         Status1("URLをクリップボードにコピーしました")
     End Sub
 
-    Private Sub ComboBox1_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
+    Private Sub Form1_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
         ' The URL copy menu only appears on right click while the address box is disabled, that
         ' is, while running. A disabled box gets no mouse events: the form gets them.
         If ComboBox1.Enabled = False And e.Button = Windows.Forms.MouseButtons.Right And ComboBox1.Bounds.Contains(e.Location) Then
