@@ -253,7 +253,6 @@ Public Class Form1
         End If
 
         Save = cSection.Save
-        cSection = cSection
         Text = "ShortCapture   Section:" & cSection.SectionName
         ' Records the section so that the next launch opens it.
         IniControl.SetIniKey(cSection.SectionName, "CurrentSection", "Current", "Setting.ini")
@@ -454,12 +453,12 @@ Public Class Form1
                 Show = cSection.Show
                 EndWait = cSection.Wait
 
-                Dim BilinearString As String = cSection.ImageFix
-                If BilinearString = "NearestNeighbor" Then
+                Dim ImageFix As String = cSection.ImageFix
+                If ImageFix = "NearestNeighbor" Then
                     fixType = Drawing2D.InterpolationMode.NearestNeighbor
-                ElseIf BilinearString = "Bilinear" Then
+                ElseIf ImageFix = "Bilinear" Then
                     fixType = Drawing2D.InterpolationMode.Bilinear
-                ElseIf BilinearString = "Bicubic" Then
+                ElseIf ImageFix = "Bicubic" Then
                     fixType = Drawing2D.InterpolationMode.Bicubic
                 End If
 
@@ -531,12 +530,10 @@ Public Class Form1
         AddHandler StopMulti.nav.DownloadFailed, AddressOf Navigate_ProgressingFaild
 
         Status1(DateTime.Now.ToString & " 開始しました")
-        Dim tcb As New TimerCallback(AddressOf ThreadMethod)
         ' The first tick comes after 100 ms, then one every cSection.reload seconds. For example,
         ' a reload of 5 gives 5000 ms. The timer is kept on StopMulti so that the callback can
         ' dispose it.
-        Dim ttm As New System.Threading.Timer(tcb, StopMulti, 100, 1000 * cSection.reload)
-        StopMulti.Timer = ttm
+        StopMulti.Timer = New System.Threading.Timer(AddressOf ThreadMethod, StopMulti, 100, 1000 * cSection.reload)
         doint += 1
 
         WaitArray = New WaitArrayList(cSection.Wreload)
@@ -582,21 +579,19 @@ Public Class Form1
 
         StatusBarPanel2.Initalize()
 
-        Dim os As navWebForDotNET = StopMulti.nav
-
-        Dim StartTime As Date = Now
+        Dim TickTime As Date = Now
 
         Dim Binary() As Byte
         SyncLock ThreadLock
-            ' StartTime here is a local copy of Now taken just before the lock, so this measures
-            ' only the time spent waiting for ThreadLock. A tick that waited longer than one
-            ' reload interval is dropped, which stops slow downloads from piling up.
-            If CInt((Now - StartTime).TotalSeconds) > cSection.reload Then
+            ' TickTime is Now taken just before the lock, so this measures only the time spent
+            ' waiting for ThreadLock. A tick that waited longer than one reload interval is
+            ' dropped, which stops slow downloads from piling up.
+            If CInt((Now - TickTime).TotalSeconds) > cSection.reload Then
                 Exit Sub
             End If
 
             Try
-                Binary = os.Readfile
+                Binary = StopMulti.nav.Readfile
                 TryTotal += 1
                 Status2()
                 System.Threading.Interlocked.Increment(ThreadCount)
@@ -778,8 +773,6 @@ Public Class Form1
         Status2()
 
         GC.Collect()
-        Exit Sub
-
     End Sub
 
     Private Sub Navigate_ProgressingStep(ByVal sender As System.Object, ByVal e As DownloadStatus)
@@ -807,11 +800,9 @@ Public Class Form1
         End If
         If PB.Height + PB.Location.Y = StatusBar1.Location.Y Then Exit Sub
 
-        s.Height = PB.Height - 8 - StatusBar1.Height + 8
-        s.Width = PB.Width - 7 + 7
+        s.Height = PB.Height - StatusBar1.Height
+        s.Width = PB.Width
         PB.Image = New Bitmap(PB.Image, s)
-
-        PB = Nothing
     End Sub
 
     Private Sub Status2()
@@ -1145,8 +1136,7 @@ Public Class Form1
     End Sub
 
     Private Sub StatusBar1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles StatusBar1.MouseMove
-        Dim str As String = Nothing
-        System.Threading.Interlocked.Exchange(str, StatusBarPanel1.Text)
+        Dim str As String = StatusBarPanel1.Text
         Dim r As String = "更新間隔:" & cSection.reload & "秒"
         Dim Check As String
         If cSection.Check Then Check = "破損チェックあり" Else Check = "破損チェックなし"
@@ -1166,18 +1156,15 @@ Public Class Form1
         NotifyIcon1.Visible = True
         running = True
 
-        Dim tcb As New TimerCallback(AddressOf Service_Notify)
         Dim ss As New StopMultiThread
         ' Refreshes the tray icon at the reload interval. The callback disposes the timer once the
         ' window is restored from the tray.
-        Dim ttm As New System.Threading.Timer(tcb, ss, 10, 1000 * cSection.reload)
-        ss.Timer = ttm
+        ss.Timer = New System.Threading.Timer(AddressOf Service_Notify, ss, 10, 1000 * cSection.reload)
     End Sub
 
     Private Sub NotifyIcon1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseMove
         Try
-            Dim str As String = Nothing
-            System.Threading.Interlocked.Exchange(str, StatusBarPanel1.Text)
+            Dim str As String = StatusBarPanel1.Text
             Dim s As String
             If UseEnd Then
                 s = EndTime.ToString
