@@ -6,8 +6,7 @@ Public Class SettingProfile
     ' プロパティ
     Public Property reload() As Integer
         Get
-            Dim tmp1 As String = gi("reload")
-            Return CInt(tmp1)
+            Return CInt(gi("reload"))
         End Get
         Set(ByVal Value As Integer)
             si(CStr(Value), "reload")
@@ -63,8 +62,7 @@ Public Class SettingProfile
     End Property
     Public Property Show() As Boolean
         Get
-            Dim tmp As String = gi("Show")
-            Return CBool(tmp)
+            Return CBool(gi("Show"))
         End Get
         Set(ByVal Value As Boolean)
             si(CStr(Value), "Show")
@@ -80,8 +78,7 @@ Public Class SettingProfile
     End Property
     Public Property Wreload() As Integer
         Get
-            Dim tmp As String = gi("Wreload")
-            Return CInt(tmp)
+            Return CInt(gi("Wreload"))
         End Get
         Set(ByVal Value As Integer)
             si(CStr(Value), "Wreload")
@@ -89,8 +86,7 @@ Public Class SettingProfile
     End Property
     Public Property Treload() As Integer
         Get
-            Dim tmp As String = gi("Treload")
-            Return CInt(tmp)
+            Return CInt(gi("Treload"))
         End Get
         Set(ByVal Value As Integer)
             si(CStr(Value), "Treload")
@@ -282,7 +278,7 @@ Public Class SettingProfile
                 si("", "URL")
                 Return ""
             Else
-                Return CStr(tmp)
+                Return tmp
             End If
         End Get
         Set(ByVal Value As String)
@@ -295,7 +291,7 @@ Public Class SettingProfile
             If tmp = "falid" Then
                 si(CStr(3.0R), "Ver")
                 pvUpdate()
-                Return CSng(3)
+                Return 3
             Else
                 Return CSng(tmp)
             End If
@@ -345,7 +341,6 @@ Public Class SettingProfile
         UseTimeout = False
         UseURL = False
         UseUsername = False
-        UseTimeout = False
         Password = ""
         URL = ""
         Timeout = 300000
@@ -370,30 +365,29 @@ Public Class SettingProfile
     End Sub
     'ListViewItem用
     Public Function SettingListViewItem() As GlacialComponents.Controls.GLItem
-        Dim HogeItem As New GlacialComponents.Controls.GLItem
-        Dim f1 As String = fileName
+        Dim ListItem As New GlacialComponents.Controls.GLItem
         Dim Second As String
-        Dim str As String = FileNameClass.ForShowString(f1, FileNameReturnMode.ForSettingShow)
+        Dim str As String = FileNameClass.ForShowString(fileName, FileNameReturnMode.ForSettingShow)
         Second = "保存先パス:" & Me.pass & vbCr & vbLf & "更新間隔" & Me.reload & "秒  " _
             & "ファイル名: " & str & "   " & IIf(Me.FixBool = True, Me.ImageFix & "で補間  ", "") & IIf(Me.UseURL = True, Me.URL, "")
-        HogeItem.SubItems(0).Text = Me.SectionName
-        HogeItem.SubItems(1).Text = Second
+        ListItem.SubItems(0).Text = Me.SectionName
+        ListItem.SubItems(1).Text = Second
         If Me.Save = True Then
-            HogeItem.SubItems(2).ImageIndex = 0
+            ListItem.SubItems(2).ImageIndex = 0
         End If
         If Me.Check = True Then
-            HogeItem.SubItems(3).ImageIndex = 1
+            ListItem.SubItems(3).ImageIndex = 1
         End If
         If Me.Wait = True Then
-            HogeItem.SubItems(4).ImageIndex = 2
+            ListItem.SubItems(4).ImageIndex = 2
         End If
         If Me.Show = False Then
-            HogeItem.SubItems(5).ImageIndex = 3
+            ListItem.SubItems(5).ImageIndex = 3
         End If
         If Me.UseUsername = True Or Me.UsePassword = True Then
-            HogeItem.SubItems(6).ImageIndex = 4
+            ListItem.SubItems(6).ImageIndex = 4
         End If
-        Return HogeItem
+        Return ListItem
     End Function
     Public Function CopyClass(ByVal SectionName As String) As SettingProfile
         Dim tmp As New SettingProfile(SectionName)
