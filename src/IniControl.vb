@@ -49,9 +49,9 @@ Module IniControl
         End If
 
         ' The API truncates values longer than 255 characters to fit this buffer.
-        Dim bears As New StringBuilder(256)
-        GetPrivateProfileString(section, key, "falid", bears, bears.Capacity, GetPath() & "\" & filename)
-        Return bears.ToString
+        Dim buffer As New StringBuilder(256)
+        GetPrivateProfileString(section, key, "falid", buffer, buffer.Capacity, GetPath() & "\" & filename)
+        Return buffer.ToString
     End Function
 
     ''' <summary>
@@ -123,7 +123,7 @@ Module IniControl
                 End Select
             Next
 
-            Return CType(keys.ToArray(Type.GetType("System.String")), String())
+            Return CType(keys.ToArray(GetType(String)), String())
         Else
             Dim str As String
             Dim names As String
