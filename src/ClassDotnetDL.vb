@@ -50,10 +50,10 @@ Public Class navWebForDotNET
                 If res.GetType().ToString = TYPE_FILE_WEB_RESPONSE Then
                     ' Readfile checks the HTTP status only when this holds the HTTP type name.
                     ' Without a user name it stays Nothing, so that check is skipped.
-                    Me.ReqsetType = TYPE_FILE_WEB_RESPONSE
+                    Me.ResponseType = TYPE_FILE_WEB_RESPONSE
                     Exit While
                 Else
-                    Me.ReqsetType = TYPE_HTTP_WEB_RESPONSE
+                    Me.ResponseType = TYPE_HTTP_WEB_RESPONSE
                     If DirectCast(res, Net.HttpWebResponse).StatusCode = 401 Then
                         'Basic認証エラー…フォームの作成
                         Dim imput As ImputForm = New ImputForm(Username, Password)
@@ -113,7 +113,7 @@ Public Class navWebForDotNET
 
 #Region "変数-定数"
     Private Credential As Net.NetworkCredential
-    Private ReqsetType As String
+    Private ResponseType As String
 #End Region
 
 #Region "ダウンロード"
@@ -144,7 +144,7 @@ Public Class navWebForDotNET
         req.Timeout = Me.Timeout
 
         Dim res As Net.WebResponse = req.GetResponse()
-        If Me.ReqsetType = TYPE_HTTP_WEB_RESPONSE Then
+        If Me.ResponseType = TYPE_HTTP_WEB_RESPONSE Then
             If DirectCast(res, Net.HttpWebResponse).StatusCode <> 200 Then
                 Dim description As String = DirectCast(res, Net.HttpWebResponse).StatusDescription
                 res.Close()
@@ -172,7 +172,7 @@ Public Class navWebForDotNET
             stream = res.GetResponseStream
 
             'ファイル読み込み
-            Dim sumread As Integer
+            Dim readCount As Integer
             Dim needRead As Integer
             Do
                 ' Each read asks for at most READ_STEPSIZE bytes and never more than the space
@@ -185,13 +185,13 @@ Public Class navWebForDotNET
                 End If
                 ' Read may return fewer bytes than asked for, so ReadData advances by the count
                 ' actually read.
-                sumread = stream.Read(FileData, ReadData, needRead)
-                ReadData += sumread
+                readCount = stream.Read(FileData, ReadData, needRead)
+                ReadData += readCount
 
                 ' The event fires after every read, including the last one that returns 0. The
                 ' final progress value is therefore reported twice.
                 RaiseEvent BlockDownloaded(Me, New DownloadStatus(FileSize, ReadData))
-            Loop While sumread <> 0
+            Loop While readCount <> 0
         Catch ex As Exception
             'エラーがあったので強制終了
             RaiseEvent DownloadFailed(Me, New DownloadStatus(FileSize, ReadData))
