@@ -97,27 +97,27 @@ Public Class Form4
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dim ssectionName As String
-        ssectionName = InputBox("新しく作成するセクション名を入力してください").Trim
-        If ssectionName = "" Then
+        Dim newSectionName As String
+        newSectionName = InputBox("新しく作成するセクション名を入力してください").Trim
+        If newSectionName = "" Then
             Exit Sub
         End If
         Dim sectionName As String
         For Each sectionName In IniControl.GetSectionNames("Setting.ini")
             ' A name that already exists is ignored without any message.
-            If ssectionName = sectionName Then Exit Sub
+            If newSectionName = sectionName Then Exit Sub
         Next
         Dim c As SettingProfile
         If CheckBox1.Checked Then
             If ListView1.SelectedItems.Count = 0 Then Exit Sub
             c = New SettingProfile(ListView1.SelectedItems(0).Text)
-            Call c.CopyClass(ssectionName)
+            Call c.CopyClass(newSectionName)
             ' The copy is read back under its new name, so the editor works on the copy and not
             ' the source.
-            c = New SettingProfile(ssectionName)
+            c = New SettingProfile(newSectionName)
             Form4_Load(Nothing, Nothing)
         Else
-            c = New SettingProfile(ssectionName)
+            c = New SettingProfile(newSectionName)
             Call c.Initialize()
             Form4_Load(Nothing, Nothing)
         End If
@@ -134,12 +134,11 @@ Public Class Form4
         Form4_Load(Nothing, Nothing)
     End Sub
     Public Shared Sub Setting(ByVal s As SettingProfile, ByVal Owner As Form, Optional ByVal TopMost As Boolean = False)
-        Dim f3 As New Setting(s)
-        f3.Owner = Owner
-        f3.TopMost = TopMost
-        If f3.ShowDialog() = DialogResult.OK Then
-        End If
-        f3.Dispose()
+        Dim f As New Setting(s)
+        f.Owner = Owner
+        f.TopMost = TopMost
+        f.ShowDialog()
+        f.Dispose()
     End Sub
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If ListView1.SelectedItems.Count = 0 Then Exit Sub
