@@ -1,6 +1,6 @@
 Imports WindowsApplication7
 
-''' <summary>The jobs of the main window (Form1), each run as Form1.Main runs the program.</summary>
+''' <summary>What the main window (Form1) does, each run as Form1.Main runs the program.</summary>
 Public Class MainWindowTests
     Inherits WithMainWindow
 

@@ -1,6 +1,6 @@
 Imports WindowsApplication7
 
-''' <summary>The jobs of the profile dialog (Form4), opened over the running main window.</summary>
+''' <summary>What the profile dialog (Form4) does, opened over the running main window.</summary>
 Public Class ProfileDialogTests
     Inherits WithMainWindow
 

@@ -1,6 +1,6 @@
 Imports WindowsApplication7
 
-''' <summary>The Setting dialog (job 27), on the profile in use.</summary>
+''' <summary>The Setting dialog, on the profile in use.</summary>
 Public Class SettingDialogTests
     Inherits WithMainWindow
 
